@@ -1,0 +1,124 @@
+Imports System.Text
+Imports System.IO
+Imports System.Security.Cryptography
+
+Public Class Criptografia
+
+    Public Shared ReadOnly Property Encoding As Encoding
+        Get
+            Return System.Text.Encoding.GetEncoding(1252)
+        End Get
+    End Property
+
+    Public Shared Function HexadecimalParaByteArray(ByVal hex As String) As Byte()
+        Dim comprimento = hex.Length
+        Dim arquivo = New Byte(CInt(comprimento / 2 - 1)) {}
+        For i As Integer = 0 To comprimento - 1 Step 2
+            arquivo(CInt(i / 2)) = Convert.ToByte(hex.Substring(i, 2), 16)
+        Next
+        Return arquivo
+    End Function
+
+    Public Shared Function ByteArrayParaHexadecimal(ByVal bytes As Byte(), Optional ByVal removeHyphens As Boolean = True) As String
+        Dim _bytes = BitConverter.ToString(bytes)
+        If removeHyphens Then
+            _bytes = _bytes.Replace("-", "")
+        End If
+        Return _bytes.ToUpper()
+    End Function
+
+    Public Shared Function ToByteArray(ByVal byteString As String) As Byte()
+        Return CInt(byteString).ToString().ToCharArray().Select(Function(x) CByte(x.ToString())).ToArray()
+    End Function
+
+    Public Shared Function CriarHashAES() As Byte()
+        Dim random As RandomNumberGenerator = RandomNumberGenerator.Create()
+        Dim arq = New Byte(31) {}
+        random.GetBytes(arq)
+
+        Return arq
+    End Function
+
+    Public Shared Function CriarAutenticacao(ByVal defaultMasterKey As String, ByVal fazerDepois As String, ByVal senha As String) As String
+        Dim defaultMasterKeyByteArray = HexadecimalParaByteArray(defaultMasterKey)
+        Dim shahash1 = SHA256.Create().ComputeHash(Encoding.GetBytes(fazerDepois))
+        Dim shahash2 = SHA256.Create().ComputeHash(Encoding.GetBytes(senha))
+        Dim chave = New Byte(shahash1.Length - 1) {}
+
+        For i = 0 To chave.Length - 1
+            chave(i) = defaultMasterKeyByteArray(i) Xor shahash2(i)
+        Next
+
+        Return BitConverter.ToString(CriarChaveAES(chave, shahash1)).Replace("-", "")
+    End Function
+
+    Public Shared Function CriarChaveAES(ByVal chaveSessao As Byte(), ByVal hash As Byte()) As Byte()
+
+        Using _aes As Aes = Aes.Create()
+            _aes.Mode = CipherMode.ECB
+            _aes.KeySize = 256
+            _aes.Padding = PaddingMode.None
+
+            Dim _encryptor = _aes.CreateEncryptor(chaveSessao, Nothing)
+
+            Using _ms = New MemoryStream()
+                Using _cs = New CryptoStream(_ms, _encryptor, CryptoStreamMode.Write)
+                    _cs.Write(hash, 0, hash.Length)
+                    _cs.FlushFinalBlock()
+                End Using
+
+                Return _ms.ToArray()
+            End Using
+        End Using
+    End Function
+
+    Public Shared Function EncriptarRSA2048(ByVal valor As String, ByVal modulo As String, ByVal expoente As String) As String
+        Dim _rsa2048 As String
+        Dim _modulo = Convert.ToBase64String(Criptografia.HexadecimalParaByteArray(modulo))
+        Dim _expoente = Convert.ToBase64String(Criptografia.ToByteArray(expoente))
+        Dim _valor = Criptografia.Encoding.GetBytes(valor)
+        Using _RSA = New RSACryptoServiceProvider(2048)
+            _RSA.FromXmlString(String.Format("<RSAKeyValue><Modulus>{0}</Modulus><Exponent>{1}</Exponent></RSAKeyValue>", _modulo, _expoente))
+            _rsa2048 = Criptografia.ByteArrayParaHexadecimal(_RSA.Encrypt(_valor, False), True)
+        End Using
+        Return _rsa2048
+    End Function
+
+    Public Shared Function EncriptarAESCBC(ByVal dados As String, ByVal hash As Byte()) As String
+        Dim _aesManaged = New AesManaged()
+        _aesManaged.Mode = CipherMode.CBC
+        _aesManaged.Padding = PaddingMode.Zeros
+        Using _aes = _aesManaged
+            Dim IV = New Byte(15) {}
+            Dim _encryptor = _aes.CreateEncryptor(hash, IV)
+
+            Using _ms = New MemoryStream()
+                Using _cs = New CryptoStream(_ms, _encryptor, CryptoStreamMode.Write)
+                    Dim arq = Encoding.GetBytes(dados)
+                    _cs.Write(arq, 0, arq.Length)
+                    _cs.FlushFinalBlock()
+                End Using
+                Return Criptografia.ByteArrayParaHexadecimal(_ms.ToArray(), True)
+            End Using
+        End Using
+    End Function
+
+    Public Shared Function DesencriptarAESCBC(ByVal dados As Byte(), ByVal hash As Byte()) As String
+        Dim _aesManaged = New AesManaged()
+        _aesManaged.Mode = CipherMode.CBC
+        _aesManaged.Padding = PaddingMode.Zeros
+        Using _aes = _aesManaged
+            Dim IV = New Byte(15) {}
+            Dim _decryptor = _aes.CreateDecryptor(hash, IV)
+
+            Using _ms = New MemoryStream(dados)
+                Using _cs = New CryptoStream(_ms, _decryptor, CryptoStreamMode.Read)
+                    Dim arq = New Byte(CInt(_ms.Length - 1)) {}
+                    _cs.Read(arq, 0, arq.Length)
+
+                    Return Encoding.GetString(arq)
+                End Using
+            End Using
+        End Using
+    End Function
+End Class
