@@ -84,6 +84,10 @@ Public Class frmCONFIGURACOES
         End If
     End Sub
 
+    Private Sub CampoAlterado(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIP.TextChanged, txtNSR.TextChanged, txtCPF.TextChanged, txtSENHA.TextChanged, txtMASTERKEY.TextChanged
+        _alterouTela = True
+    End Sub
+
     Private Sub AtualizaStatus(ByVal status As DataTable) Handles _fenriTra.RecebeStatus
         ' BeginInvoke queues the grid update on the form's thread. Controls must not be touched
         ' from the thread that raised the event.
@@ -129,6 +133,7 @@ Public Class frmCONFIGURACOES
         _configuracoes.Senha = txtSENHA.Text
         _configuracoes.MasterKey = txtMASTERKEY.Text
         _configuracoes.SalvarConfiguracoes(CaminhoAplicacao, CodigoEquipamento)
+        _alterouTela = False
 
         Return True
     End Function

@@ -1,0 +1,66 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports FenriTra
+Imports Xunit
+
+''' <summary>
+''' A tela de configurações como o programa a abre com CONFIG (F2, F3).
+''' </summary>
+Public Class TelaConfiguracoesTestes
+
+    Private Shared Function Campo(tela As Form, nome As String) As Control
+        Return tela.Controls.Find(nome, True)(0)
+    End Function
+
+    ''' <summary>
+    ''' Fecha a tela e diz se ela perguntou se deveria salvar (respondendo Não).
+    ''' </summary>
+    Private Shared Function FecharPerguntou(tela As Form) As Boolean
+        Dim perguntou As Boolean = False
+        Dim relogio As New Timer With {.Interval = 200}
+        AddHandler relogio.Tick, Sub()
+                                     For Each aberta As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If aberta IsNot tela Then
+                                             perguntou = True
+                                             aberta.DialogResult = DialogResult.No
+                                         End If
+                                     Next
+                                 End Sub
+        relogio.Start()
+        tela.Close()
+        relogio.Stop()
+        Return perguntou
+    End Function
+
+    <Fact>
+    Public Sub ConcluirSalvaComNsrUmEFechaSemPerguntar()
+        CaminhoAplicacao = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString()) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(CaminhoAplicacao)
+        CodigoEquipamento = 1
+        RodandoServico = True
+        Dim tela As New frmCONFIGURACOES
+        tela.Show()
+        Campo(tela, "txtIP").Text = "127.0.0.1"
+        Campo(tela, "txtCPF").Text = "529.982.247-25"
+        Campo(tela, "txtSENHA").Text = "segredo"
+        Campo(tela, "txtMASTERKEY").Text = New String("A"c, 64)
+        Campo(tela, "txtNSR").Text = "0"
+        CType(Campo(tela, "btnCONCLUIR"), Button).PerformClick()
+
+        Assert.Equal({"127.0.0.1", "1", "529.982.247-25", "segredo", New String("A"c, 64)},
+                     File.ReadAllLines(CaminhoAplicacao & "fenritra_config1.ini"))
+        Assert.Contains("Configurações salvas com êxito", File.ReadAllText(CaminhoAplicacao & "erro.txt"))
+
+        Dim reaberta As New frmCONFIGURACOES
+        reaberta.Show()
+        Assert.Equal("1", Campo(reaberta, "txtNSR").Text)
+        Assert.False(FecharPerguntou(reaberta))
+
+        reaberta = New frmCONFIGURACOES
+        reaberta.Show()
+        Campo(reaberta, "txtSENHA").Text = "outra"
+        Assert.True(FecharPerguntou(reaberta))
+        RodandoServico = False
+    End Sub
+
+End Class
