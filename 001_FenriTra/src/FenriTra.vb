@@ -374,6 +374,7 @@ Public Class FenriTra
         _protocolo = New ProtocoloCyvinix
     End Sub
     Public Function ExecutarOperacao(operacao As TipoOperacao) As ResultadoOperacao
+        Cancelar = False
         Try
             If Not _configuracoes.ValidarConfiguracao() Then
                 Return ResultadoOperacao.ComErro("Arquivo de configurações inválido.")
@@ -425,7 +426,8 @@ Public Class FenriTra
     End Function
 #Region "Código para cancelamento de processo"
     ''' <summary>
-    ''' Checked before each employee and each record block. Work already sent is not undone.
+    ''' Checked before each employee and each record block; cleared when an operation starts. Work
+    ''' already sent is not undone.
     ''' </summary>
     Public Cancelar As Boolean
 #End Region

@@ -4,9 +4,9 @@ Imports FenriTra
 Imports Xunit
 
 ''' <summary>
-''' A tela de configurações como o programa a abre com CONFIG (F2, F3).
+''' As telas como o programa as abre: CONFIG (F2, F3) e ENV agendado (F9).
 ''' </summary>
-Public Class TelaConfiguracoesTestes
+Public Class TelasTestes
 
     Private Shared Function Campo(tela As Form, nome As String) As Control
         Return tela.Controls.Find(nome, True)(0)
@@ -61,6 +61,30 @@ Public Class TelaConfiguracoesTestes
         Campo(reaberta, "txtSENHA").Text = "outra"
         Assert.True(FecharPerguntou(reaberta))
         RodandoServico = False
+    End Sub
+
+    <Fact>
+    Public Sub EnvioAgendadoMandaTudoNaOrdemEFechaSozinho()
+        Using ambiente As New Ambiente("127.0.0.20")
+            ambiente.GravarEmpresa("EMPRESA DE TESTE LTDA")
+            ambiente.GravarFuncionarios(Ambiente.LinhaFuncionario("1", "ANA", "012345678901", "I"),
+                                        Ambiente.LinhaFuncionario("", "SEM IDENTIFICADOR", "012345678902", "I"))
+            ambiente.Relogio.DataHora = New Date(2001, 1, 1)
+            Dim pastaAtual = Environment.CurrentDirectory
+            Environment.CurrentDirectory = ambiente.Pasta
+            AgendDataHora = True : AgendEmpregador = True : AgendLista = True
+            Dim tela As New frmENVIAR
+            tela.Show()
+            AgendDataHora = False : AgendEmpregador = False : AgendLista = False
+            Environment.CurrentDirectory = pastaAtual
+
+            Assert.True(tela.IsDisposed)
+            Assert.InRange((ambiente.Relogio.DataHora - Now).TotalSeconds, -5, 5)
+            Assert.Equal("EMPRESA DE TESTE LTDA", ambiente.Relogio.Empregador("NOME"))
+            Assert.Equal({"012345678901"}, ambiente.Relogio.Funcionarios.Select(Function(f) f("PIS")))
+            Assert.Contains("SEM IDENTIFICADOR", File.ReadAllText(Directory.GetFiles(ambiente.Pasta, "ListaRejeitados *.txt").Single()))
+            Assert.Contains("Funcionários enviados com êxito", File.ReadAllText(ambiente.Pasta & "erro.txt"))
+        End Using
     End Sub
 
 End Class

@@ -1,0 +1,54 @@
+Imports System.IO
+Imports FenriTra
+Imports Relogio
+
+''' <summary>
+''' Uma pasta de aplicação nova, com fenritra_config1.ini apontando para um relógio substituto
+''' no endereço dado, e os arquivos de troca na forma de largura fixa que o sistema grava.
+''' </summary>
+Public Class Ambiente
+    Implements IDisposable
+
+    Public Shared ReadOnly Registros As String() = {
+        "0000000013011220260800012345678901",
+        "0000000024011220260900011220260901",
+        "0000000033301220261200012345678902",
+        "0000000043311220261800012345678901",
+        "0000000053021220260815012345678902",
+        "0000000063021220261700012345678901",
+        "0000000073031220260800012345678901"}
+
+    Public ReadOnly Pasta As String
+    Public ReadOnly Relogio As ServidorRelogio
+
+    Public Sub New(ByVal ip As String, Optional ByVal nsr As String = "1", Optional ByVal comRelogio As Boolean = True)
+        Pasta = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString()) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(Pasta)
+        CaminhoAplicacao = Pasta
+        CodigoEquipamento = 1
+        RodandoServico = True
+        File.WriteAllLines(Pasta & "fenritra_config1.ini", {ip, nsr, "529.982.247-25", "segredo", New String("A"c, 64)})
+        If comRelogio Then
+            Relogio = New ServidorRelogio(ip, Registros, 2)
+            Relogio.Iniciar()
+        End If
+    End Sub
+
+    Public Shared Function LinhaFuncionario(identificador As String, nome As String, pis As String, acao As String) As String
+        Return identificador.PadLeft(20) & "    " & nome.PadRight(50) & pis.PadRight(20) & " " & acao
+    End Function
+
+    Public Sub GravarFuncionarios(ParamArray linhas As String())
+        File.WriteAllLines(Pasta & "fun_sai.txt", linhas, encodingASCII)
+    End Sub
+
+    Public Sub GravarEmpresa(nome As String)
+        File.WriteAllText(Pasta & "emp_sai.txt", "1" & "12.345.678/0001-90".PadRight(18) & Space(52) &
+                          "RUA DAS FLORES, 100".PadRight(100) & Space(100) & "123456789012" & Space(3) & nome.PadRight(150), encodingASCII)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Relogio?.Parar()
+        RodandoServico = False
+    End Sub
+End Class
