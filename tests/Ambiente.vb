@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports FenriTra
 Imports Relogio
 
@@ -45,6 +46,44 @@ Public Class Ambiente
     Public Sub GravarEmpresa(nome As String)
         File.WriteAllText(Pasta & "emp_sai.txt", "1" & "12.345.678/0001-90".PadRight(18) & Space(52) &
                           "RUA DAS FLORES, 100".PadRight(100) & Space(100) & "123456789012" & Space(3) & nome.PadRight(150), encodingASCII)
+    End Sub
+
+    ''' <summary>
+    ''' O CYVINIX sobre a mesma pasta e o mesmo código, como o Startup dele os passa ao FenriTra.
+    ''' </summary>
+    Public Sub UsarNoCyvinix()
+        CYVINIX.My.modPRINCIPAL.CaminhoSistema = Pasta
+        CYVINIX.My.modPRINCIPAL.cod_equipamento = 1
+    End Sub
+
+    ''' <summary>
+    ''' Roda a ação, com as mensagens processadas, respondendo a cada caixa de mensagem que ela
+    ''' abrir; devolve quantas abriu.
+    ''' </summary>
+    Public Shared Function ResponderCaixas(acao As Action, Optional resposta As DialogResult = DialogResult.No) As Integer
+        Dim caixas As New HashSet(Of Form)
+        Dim relogio As New Timer With {.Interval = 200}
+        AddHandler relogio.Tick, Sub()
+                                     For Each caixa In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+                                         caixas.Add(caixa)
+                                         caixa.DialogResult = resposta
+                                     Next
+                                 End Sub
+        relogio.Start()
+        acao()
+        relogio.Stop()
+        Return caixas.Count
+    End Function
+
+    ''' <summary>
+    ''' Processa as mensagens da tela até a condição valer, por no máximo 30 segundos.
+    ''' </summary>
+    Public Shared Sub Esperar(condicao As Func(Of Boolean))
+        Dim limite = Now.AddSeconds(30)
+        While Not condicao() AndAlso Now < limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -12,26 +12,6 @@ Public Class TelasTestes
         Return tela.Controls.Find(nome, True)(0)
     End Function
 
-    ''' <summary>
-    ''' Fecha a tela e diz se ela perguntou se deveria salvar (respondendo Não).
-    ''' </summary>
-    Private Shared Function FecharPerguntou(tela As Form) As Boolean
-        Dim perguntou As Boolean = False
-        Dim relogio As New Timer With {.Interval = 200}
-        AddHandler relogio.Tick, Sub()
-                                     For Each aberta As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If aberta IsNot tela Then
-                                             perguntou = True
-                                             aberta.DialogResult = DialogResult.No
-                                         End If
-                                     Next
-                                 End Sub
-        relogio.Start()
-        tela.Close()
-        relogio.Stop()
-        Return perguntou
-    End Function
-
     <Fact>
     Public Sub ConcluirSalvaComNsrUmEFechaSemPerguntar()
         CaminhoAplicacao = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString()) & Path.DirectorySeparatorChar
@@ -54,12 +34,12 @@ Public Class TelasTestes
         Dim reaberta As New frmCONFIGURACOES
         reaberta.Show()
         Assert.Equal("1", Campo(reaberta, "txtNSR").Text)
-        Assert.False(FecharPerguntou(reaberta))
+        Assert.Equal(0, Ambiente.ResponderCaixas(AddressOf reaberta.Close))
 
         reaberta = New frmCONFIGURACOES
         reaberta.Show()
         Campo(reaberta, "txtSENHA").Text = "outra"
-        Assert.True(FecharPerguntou(reaberta))
+        Assert.Equal(1, Ambiente.ResponderCaixas(AddressOf reaberta.Close))
         RodandoServico = False
     End Sub
 

@@ -5,6 +5,7 @@ Public Class frmCOLETA
     Private Sub RecebeAFD()
 
         Dim objREP As CyvinixREP = New CyvinixREP()
+        AddHandler objREP.Progresso, AddressOf objREP_Progresso
         Dim Linha As String = ""
         Dim Batidas As New System.Text.StringBuilder
         Dim Config As CyvinixREP.stuConfig = objREP.CarregaConfig
@@ -33,9 +34,9 @@ Public Class frmCOLETA
                     Using stmRel As New System.IO.StreamReader(CaminhoSistema & "afd.rel")
                         While Not stmRel.EndOfStream
                             Linha = stmRel.ReadLine
-                            ' Keeps only lines whose 11th character is "3" (punch records); lines
-                            ' of 11 characters or fewer are skipped.
-                            If Linha.Length > 11 AndAlso Linha.Substring(10, 1) = "3" Then
+                            ' Keeps only lines whose record type, right after the 9-digit NSR, is
+                            ' "3" (punch records); lines of 11 characters or fewer are skipped.
+                            If Linha.Length > 11 AndAlso Linha.Substring(9, 1) = "3" Then
                                 Batidas.AppendLine(Linha)
                             End If
                         End While

@@ -128,7 +128,8 @@ Public Class frmENVIO
     End Sub
 
     Private Sub btnCANCELA_EXEC(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCANCEL.Click
-        If Not t.IsAlive Then
+        If t.IsAlive Then
+            objREP.Cancelar = True
         End If
     End Sub
 
@@ -196,7 +197,8 @@ Public Class frmENVIO
     End Sub
 
     Private Sub frmENVIO_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        modPRINCIPAL.CentralizaObjeto(pnlPROGRESSO, Me)
+        FenriTra.modPRINCIPAL.CentralizaObjeto(pnlPROGRESSO, Me)
+        AddHandler objREP.Progresso, AddressOf cCYVINIX_Progresso
 
         ' Every transfer connects to dados_equip.IP, so this must run before any link click or
         ' Shown.

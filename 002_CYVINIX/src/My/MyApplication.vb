@@ -11,6 +11,7 @@ Namespace My
                 ' Set this first, because GravaErro builds the log path from it and is called if
                 ' any later step fails.
                 CaminhoSistema = System.Windows.Forms.Application.StartupPath & "\"
+                Global.FenriTra.modPRINCIPAL.CaminhoAplicacao = CaminhoSistema
                 ' Opening with append False empties envio_ok.txt on every start.
                 Dim arqEnvio As New StreamWriter(CaminhoSistema & "envio_ok.txt", False)
                 arqEnvio.Write("")
@@ -37,6 +38,7 @@ Namespace My
                     ' The other modes need a numeric device code as the second argument. If it is
                     ' missing or not a number, this throws.
                     cod_equipamento = CInt(argumentos(1))
+                    Global.FenriTra.modPRINCIPAL.CodigoEquipamento = cod_equipamento
                 End If
 
                 ' Flags are read from the third argument on, in every mode. Unknown flags are

@@ -1,0 +1,38 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' O início dos dois programas com argumentos errados (F1, C1), como o sistema de ponto os chama.
+''' </summary>
+Public Class InicioTestes
+
+    Private Shared ReadOnly Pasta As String = AppDomain.CurrentDomain.BaseDirectory
+    Private Shared ReadOnly ArquivoErro As String = Path.Combine(Pasta, "erro.txt")
+
+    Private Shared Function Iniciar(argumentos As String) As Process
+        Return Process.Start(New ProcessStartInfo("mono", argumentos) With {.WorkingDirectory = Pasta, .UseShellExecute = False})
+    End Function
+
+    <Fact>
+    Public Sub FenriTraSemArgumentosAvisaEComAcaoDesconhecidaTermina()
+        Using programa = Iniciar("FenriTra.exe 1 XYZ")
+            Assert.True(programa.WaitForExit(30000))
+            Assert.Equal(0, programa.ExitCode)
+        End Using
+        Using programa = Iniciar("FenriTra.exe")
+            Assert.False(programa.WaitForExit(5000))
+            programa.Kill()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CyvinixSemArgumentosGravaOErro()
+        File.Delete(ArquivoErro)
+        Using programa = Iniciar("CYVINIX.exe")
+            Ambiente.Esperar(Function() File.Exists(ArquivoErro) AndAlso File.ReadAllText(ArquivoErro).Contains("index"))
+            programa.Kill()
+        End Using
+        Assert.Contains("index", File.ReadAllText(ArquivoErro))
+    End Sub
+
+End Class
