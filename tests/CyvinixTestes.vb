@@ -26,6 +26,16 @@ Public Class CyvinixTestes
     End Sub
 
     <Fact>
+    Public Sub ConectarFalhaSemConfiguracaoValidaOuSemRelogio()
+        Using ambiente As New Ambiente("127.0.0.29", comRelogio:=False)
+            ambiente.UsarNoCyvinix()
+            Assert.False(New CyvinixREP().Conectar("127.0.0.29"))
+            File.WriteAllLines(ambiente.Pasta & "fenritra_config1.ini", {"127.0.0.29", "1", "529.982.247-25"})
+            Assert.False(New CyvinixREP().Conectar("127.0.0.29"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EnviaDataHoraAcertaORelogio()
         Using ambiente As New Ambiente("127.0.0.22")
             ambiente.Relogio.DataHora = New Date(2001, 1, 1)
