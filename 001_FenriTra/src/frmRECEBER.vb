@@ -14,6 +14,13 @@ Public Class frmRECEBER
 
     End Sub
 
+    ''' <summary>
+    ''' Fechar a tela encerra o laço de mensagens: no Mono, a tela fechada ainda no Load o deixaria rodando sem janela.
+    ''' </summary>
+    Private Sub frmRECEBER_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Application.ExitThread()
+    End Sub
+
     Private Sub frmRECEBER_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ReceberMarcacoes()
     End Sub
