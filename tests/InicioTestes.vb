@@ -2,7 +2,8 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' O início dos dois programas com argumentos errados (F1, C1), como o sistema de ponto os chama.
+''' O início dos dois programas com argumentos errados (F1, C1) e do REC com configuração inválida (F12),
+''' como o sistema de ponto os chama.
 ''' </summary>
 Public Class InicioTestes
 
@@ -22,6 +23,20 @@ Public Class InicioTestes
         Using programa = Iniciar("FenriTra.exe")
             Assert.False(programa.WaitForExit(5000))
             programa.Kill()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FenriTraRecebendoComConfiguracaoInvalidaAvisaETermina()
+        File.WriteAllLines(Path.Combine(Pasta, "fenritra_config1.ini"), {"127.0.0.1"})
+        Using programa = Iniciar("FenriTra.exe 1 REC")
+            ' Responde OK à caixa "Arquivo de configurações inválido.", de título FenriTra.
+            Using tecla = Process.Start("xdotool", "search --sync --name ^FenriTra$ windowfocus --sync key Return")
+                Assert.True(tecla.WaitForExit(30000))
+            End Using
+            Dim terminou = programa.WaitForExit(30000)
+            If Not terminou Then programa.Kill()
+            Assert.True(terminou)
         End Using
     End Sub
 
