@@ -139,6 +139,13 @@ Public Class OperacoesTestes
             Dim semRelogio = New FenriTra.FenriTra().ExecutarOperacao(TipoOperacao.ENVIAR_DATA_HORA)
             Assert.True(semRelogio.Erro)
             Assert.Contains("refused", semRelogio.MensagemErro, StringComparison.OrdinalIgnoreCase)
+
+            ' Um relógio que aceita a conexão e nunca responde: o tempo esgotado da quarta tentativa chega a quem chamou.
+            Dim mudo As New Net.Sockets.TcpListener(Net.IPAddress.Parse("127.0.0.19"), 80)
+            mudo.Start()
+            Dim esgotado = Assert.Throws(Of Net.WebException)(Function() New HttpHelper("127.0.0.19").Post("MRP/RTC/SetTime", New DadosSerializados, 300))
+            mudo.Stop()
+            Assert.Equal(Net.WebExceptionStatus.Timeout, esgotado.Status)
         End Using
     End Sub
 

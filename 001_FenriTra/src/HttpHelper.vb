@@ -65,9 +65,10 @@ Public Class HttpHelper
                 Return responseBody
 
             Catch ex As WebException
-                ' Other WebExceptions are rethrown at once; RepProtocolException is not caught
-                ' here, so device errors are never retried.
-                If ex.Status = WebExceptionStatus.Timeout AndAlso count < 4 Then
+                ' A timeout is retried until the fourth attempt, whose timeout is rethrown; other
+                ' WebExceptions are rethrown at once. RepProtocolException is not caught here, so
+                ' device errors are never retried.
+                If ex.Status = WebExceptionStatus.Timeout AndAlso count < 3 Then
                     Continue For
                 End If
 
@@ -77,7 +78,7 @@ Public Class HttpHelper
 
         Next
 
-        ' Reached only after every attempt timed out; the caller then gets an empty string.
+        ' Not reached: the fourth attempt returns or throws.
         Return responseBody
 
     End Function
