@@ -55,7 +55,7 @@ Public Class OperacoesTestes
     Public Sub EnviarFuncionariosIncluiAlteraExcluiERejeita()
         Using ambiente As New Ambiente("127.0.0.14")
             ambiente.GravarFuncionarios(Ambiente.LinhaFuncionario("2", "MARIA", "012345678902", "I"),
-                                        Ambiente.LinhaFuncionario("3", "OUTRO", "012345678999", "I"),
+                                        Ambiente.LinhaFuncionario("3", "OUTRO – FILHO", "012345678999", "I"),
                                         Ambiente.LinhaFuncionario("4", "CARLOS", "012345678906", "I"))
             Assert.False(New FenriTra.FenriTra().ExecutarOperacao(TipoOperacao.ENVIAR_FUNCIONARIOS).Erro)
 
@@ -73,7 +73,7 @@ Public Class OperacoesTestes
 
             Assert.Equal("Funcionários enviados com êxito", fenriTra.ExecutarOperacao(TipoOperacao.ENVIAR_FUNCIONARIOS).Conteudo)
 
-            Assert.Equal({"MARIA SOUZA,012345678902,2", "OUTRO,012345678999,3", "JOSE DA CONCEICAO,012345678901,1"},
+            Assert.Equal({"MARIA SOUZA,012345678902,2", "OUTRO – FILHO,012345678999,3", "JOSE DA CONCEICAO,012345678901,1"},
                          ambiente.Relogio.Funcionarios.Select(Function(f) f("NOME") & "," & f("PIS") & "," & f("KBD")))
             Assert.Equal({"012345678901", "012345678902", "012345678906"}, File.ReadAllLines(ambiente.Pasta & "envio_ok.txt"))
             Assert.Equal({"012345678903", "012345678904", "012345678905"}, rejeitados.Select(Function(r) r.Funcionario.Pis))

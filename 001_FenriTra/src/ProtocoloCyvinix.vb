@@ -29,12 +29,12 @@ Public Class ProtocoloCyvinix
         Dim resultado As String = ""
 
         For Each c As Char In url
-            ' Only ASCII letters and digits pass; others become %XX of their code (space gives
-            ' %20). Codes above 255 make Convert.ToByte throw.
+            ' Only ASCII letters and digits pass; others become %XX of their Windows-1252 code
+            ' (space gives %20, an en dash %96).
             If c >= "0"c AndAlso c <= "9"c OrElse c >= "A"c AndAlso c <= "Z"c OrElse c >= "a"c AndAlso c <= "z"c Then
                 resultado &= c
             Else
-                resultado &= "%" & BitConverter.ToString(New Byte() {Convert.ToByte(c)})
+                resultado &= "%" & BitConverter.ToString(Criptografia.Encoding.GetBytes(c.ToString()))
             End If
         Next
 
