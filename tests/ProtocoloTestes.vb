@@ -34,4 +34,11 @@ Public Class ProtocoloTestes
         Assert.Equal(64, esperado.Length)
     End Sub
 
+    <Fact>
+    Public Sub RespostaCriptografadaVoltaSemOsZerosDoPreenchimento()
+        Dim chave = Criptografia.CriarHashAES()
+        Dim resposta = Criptografia.HexadecimalParaByteArray(Criptografia.EncriptarAESCBC("ERROR:2", chave))
+        Assert.Equal("ERROR:2", Criptografia.DesencriptarAESCBC(resposta, chave))
+    End Sub
+
 End Class

@@ -114,9 +114,14 @@ Public Class Criptografia
             Using _ms = New MemoryStream(dados)
                 Using _cs = New CryptoStream(_ms, _decryptor, CryptoStreamMode.Read)
                     Dim arq = New Byte(CInt(_ms.Length - 1)) {}
-                    _cs.Read(arq, 0, arq.Length)
+                    Dim lidos As Integer = 0, n As Integer
+                    Do
+                        n = _cs.Read(arq, lidos, arq.Length - lidos)
+                        lidos += n
+                    Loop While n > 0 AndAlso lidos < arq.Length
 
-                    Return Encoding.GetString(arq)
+                    ' The zero padding is not removed by the cipher, so it is trimmed from the text.
+                    Return Encoding.GetString(arq, 0, lidos).TrimEnd(ChrW(0))
                 End Using
             End Using
         End Using
