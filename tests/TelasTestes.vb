@@ -67,4 +67,30 @@ Public Class TelasTestes
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FecharDuranteOEnvioNaoFechaATelaNemInterrompeOEnvio()
+        Using ambiente As New Ambiente("127.0.0.30")
+            ambiente.GravarFuncionarios(Enumerable.Range(1, 20).Select(Function(i) Ambiente.LinhaFuncionario(i.ToString(), "FUNCIONARIO " & i, (12345678900 + i).ToString("000000000000"), "I")).ToArray())
+            RodandoServico = False
+            Dim tela As New frmENVIAR
+            tela.Show()
+            Dim link = CType(Campo(tela, "lnkENVIAR_FUNCIONARIOS"), LinkLabel)
+            Dim fechar As New Timer With {.Interval = 300}
+            AddHandler fechar.Tick, Sub()
+                                        fechar.Stop()
+                                        CType(Campo(tela, "btnFECHAR"), Button).PerformClick()
+                                    End Sub
+            ' O clique no link, com a tela já aberta, e Fechar 300 ms depois, no meio do envio.
+            Ambiente.ResponderCaixas(Sub()
+                                         fechar.Start()
+                                         GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+                                     End Sub, DialogResult.OK)
+
+            Assert.False(tela.IsDisposed)
+            Assert.Equal(20, ambiente.Relogio.Funcionarios.Count)
+            tela.Close()
+            Assert.True(tela.IsDisposed)
+        End Using
+    End Sub
+
 End Class

@@ -29,6 +29,13 @@ Public Class frmENVIAR
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Enquanto um envio roda (links desabilitados), a tela não fecha; para pará-lo, Cancelar.
+    ''' </summary>
+    Private Sub frmENVIAR_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = Not Me.SecPANEL1.Enabled
+    End Sub
+
     Private Sub lnkENVIAR_FUNCIONARIOS_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkENVIAR_FUNCIONARIOS.LinkClicked
         EnviarFuncionarios()
     End Sub
@@ -75,7 +82,7 @@ Public Class frmENVIAR
     Private Sub EnviarDataHora()
         Me.pnlCOMUNICACAO.Visible = True
         Me.pnlCOMUNICACAO.BringToFront()
-        Me.lnkENVIAR_DATA_HORA.Enabled = False
+        Me.SecPANEL1.Enabled = False
         Dim resultado As New ResultadoOperacao
         Dim thread As New Threading.Thread(
             Sub()
@@ -94,14 +101,14 @@ Public Class frmENVIAR
         Else
             Mensagem(resultado.Conteudo, MessageBoxIcon.Information, MessageBoxButtons.OK)
         End If
-        Me.lnkENVIAR_DATA_HORA.Enabled = True
+        Me.SecPANEL1.Enabled = True
         Me.pnlCOMUNICACAO.Visible = False
     End Sub
 
     Private Sub EnviarEmpresa()
         Me.pnlCOMUNICACAO.Visible = True
         Me.pnlCOMUNICACAO.BringToFront()
-        Me.lnkENVIAR_EMPRESA.Enabled = False
+        Me.SecPANEL1.Enabled = False
         Dim resultado As New ResultadoOperacao
         Dim thread As New Threading.Thread(
                    Sub()
@@ -117,13 +124,13 @@ Public Class frmENVIAR
         Else
             Mensagem(resultado.Conteudo, MessageBoxIcon.Information, MessageBoxButtons.OK)
         End If
-        Me.lnkENVIAR_EMPRESA.Enabled = True
+        Me.SecPANEL1.Enabled = True
         Me.pnlCOMUNICACAO.Visible = False
     End Sub
     Private Sub EnviarFuncionarios()
         Me.pnlCOMUNICACAO.Visible = True
         Me.pnlCOMUNICACAO.BringToFront()
-        Me.lnkENVIAR_FUNCIONARIOS.Enabled = False
+        Me.SecPANEL1.Enabled = False
         Dim resultado As New ResultadoOperacao
         Dim thread As New Threading.Thread(
                    Sub()
@@ -139,7 +146,7 @@ Public Class frmENVIAR
         Else
             Mensagem(resultado.Conteudo, MessageBoxIcon.Information, MessageBoxButtons.OK)
         End If
-        Me.lnkENVIAR_FUNCIONARIOS.Enabled = True
+        Me.SecPANEL1.Enabled = True
         Me.pnlCOMUNICACAO.Visible = False
         ' Only the employee send switches the bar to blocks, so the marquee and caption are
         ' restored for the next send.

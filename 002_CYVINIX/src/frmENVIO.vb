@@ -7,6 +7,13 @@ Public Class frmENVIO
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Enquanto um envio roda (links bloqueados), a tela não fecha; para pará-lo, Cancelar.
+    ''' </summary>
+    Private Sub frmENVIO_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = Not Me.lnkDATAHORA.Enabled
+    End Sub
+
     Private Sub lnkEMPRESA_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkEMPRESA.LinkClicked
         BloqueiaLinks(False)
 
