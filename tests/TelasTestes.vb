@@ -40,6 +40,16 @@ Public Class TelasTestes
         reaberta.Show()
         Campo(reaberta, "txtSENHA").Text = "outra"
         Assert.Equal(1, Ambiente.ResponderCaixas(AddressOf reaberta.Close))
+
+        ' Com o arquivo aberto por outro programa, Concluir avisa o erro e a tela fica aberta.
+        reaberta = New frmCONFIGURACOES
+        reaberta.Show()
+        Using bloqueio = File.Open(CaminhoAplicacao & "fenritra_config1.ini", FileMode.Open, FileAccess.Read, FileShare.None)
+            CType(Campo(reaberta, "btnCONCLUIR"), Button).PerformClick()
+        End Using
+        Assert.False(reaberta.IsDisposed)
+        Assert.Contains("Houve um erro ao gravar o arquivo", File.ReadAllText(CaminhoAplicacao & "erro.txt"))
+        reaberta.Dispose()
         RodandoServico = False
     End Sub
 

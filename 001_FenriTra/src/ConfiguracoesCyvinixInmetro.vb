@@ -104,8 +104,9 @@ Public Class ConfiguracoesCyvinixInmetro
             End Using
         Catch ex As Exception
 
-            ' Failures are only logged, so the caller is not told when the file was not written.
+            ' Failures are logged and rethrown, so the caller knows the file was not written.
             GravaErro(ex)
+            Throw
         End Try
     End Sub
     Public Function ValidarConfiguracao() As Boolean

@@ -132,7 +132,12 @@ Public Class frmCONFIGURACOES
         _configuracoes.CPF = txtCPF.Text
         _configuracoes.Senha = txtSENHA.Text
         _configuracoes.MasterKey = txtMASTERKEY.Text
-        _configuracoes.SalvarConfiguracoes(CaminhoAplicacao, CodigoEquipamento)
+        Try
+            _configuracoes.SalvarConfiguracoes(CaminhoAplicacao, CodigoEquipamento)
+        Catch ex As Exception
+            Mensagem("Houve um erro ao gravar o arquivo. Consulte o log erros", MessageBoxIcon.Error, MessageBoxButtons.OK)
+            Return False
+        End Try
         _alterouTela = False
 
         Return True
