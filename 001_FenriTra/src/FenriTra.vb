@@ -374,7 +374,6 @@ Public Class FenriTra
         _protocolo = New ProtocoloCyvinix
     End Sub
     Public Function ExecutarOperacao(operacao As TipoOperacao) As ResultadoOperacao
-        Cancelar = False
         Try
             If Not _configuracoes.ValidarConfiguracao() Then
                 Return ResultadoOperacao.ComErro("Arquivo de configurações inválido.")
@@ -422,11 +421,13 @@ Public Class FenriTra
         Catch ex As Exception
             GravaErro(ex)
             Return ResultadoOperacao.ComErro(ex.Message)
+        Finally
+            Cancelar = False
         End Try
     End Function
 #Region "Código para cancelamento de processo"
     ''' <summary>
-    ''' Checked before each employee and each record block; cleared when an operation starts. Work
+    ''' Checked before each employee and each record block; cleared when an operation ends. Work
     ''' already sent is not undone.
     ''' </summary>
     Public Cancelar As Boolean

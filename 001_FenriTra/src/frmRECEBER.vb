@@ -39,11 +39,13 @@ Public Class frmRECEBER
         '== Classe para tratar o resultado da operação
         Dim resultado As New ResultadoOperacao
 
+        '== Criada antes da thread: um clique em Cancelar sempre a encontra
+        _comunicacao = New FenriTra
+
         '== Iniciando thread para receber marcações
         Dim thrRECEBER As New System.Threading.Thread(Sub()
                                                           ' The worker replaces resultado, which is read only
                                                           ' after the loop below sees the thread finish.
-                                                          _comunicacao = New FenriTra
                                                           resultado = _comunicacao.ExecutarOperacao(TipoOperacao.RECEBER_MARCACOES)
                                                       End Sub)
         thrRECEBER.Start()
