@@ -248,6 +248,7 @@ Public Class FenriTra
         ' This must run before the three lists below are built, because it removes rejected
         ' employees from arquivos.
         Dim rejeitados = ValidarListaEnvioFuncionarios(arquivos, equipamento)
+        _listaPessoasEnviadas.Clear()
         ' Employees are matched to the device by PIS. Any action other than "E" becomes an
         ' include or an edit, depending on whether the PIS is already on the device.
         Dim incluir = arquivos.FindAll(Function(funcSistema) funcSistema.Acao <> "E" AndAlso Not equipamento.Any(Function(funcEquipamento) funcSistema.Pis = funcEquipamento.Pis))
@@ -264,7 +265,7 @@ Public Class FenriTra
         Call AlterarFuncionarios(alterar)
         Call ExcluirFuncionarios(excluir)
 
-        ' Written even after a cancel. The list holds only the employees actually posted.
+        ' Written even after a cancel. The list holds only the employees posted in this send.
         _arquivos.SalvarEnvioOK(_listaPessoasEnviadas)
 
         If rejeitados.Count > 0 Then

@@ -62,6 +62,7 @@ Public Class frmENVIAR
             ' closes.
             Me.Invoke(Sub()
                           frm.ShowDialog()
+                          frm.Dispose()
                       End Sub)
         End If
     End Sub
@@ -148,9 +149,10 @@ Public Class frmENVIAR
         End If
         Me.SecPANEL1.Enabled = True
         Me.pnlCOMUNICACAO.Visible = False
-        ' Only the employee send switches the bar to blocks, so the marquee and caption are
-        ' restored for the next send.
+        ' Only the employee send switches the bar to blocks, so the marquee, count and caption
+        ' are restored for the next send.
         Me.prbPROC.Style = Windows.Forms.ProgressBarStyle.Marquee
+        Me.prbPROC.Value = 0
         Me.Label37.Text = "Comunicando"
     End Sub
 

@@ -18,10 +18,10 @@ Public Class frmREJEITADAS
 
             _fileHelper.SalvarFuncionariosRejeitados(Dialogo.FileName, _rejeitados)
 
-            Dialogo.Dispose()
             Cursor = Cursors.Default
             btnSALVAR.Enabled = True
         End If
+        Dialogo.Dispose()
     End Sub
 
     Public Sub AdicionarListaRejeitados(ByVal rejeitados As List(Of EnvioRejeitado))
