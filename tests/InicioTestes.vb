@@ -41,11 +41,17 @@ Public Class InicioTestes
     End Sub
 
     <Fact>
-    Public Sub CyvinixSemArgumentosGravaOErro()
+    Public Sub CyvinixSemArgumentosGravaOErroETermina()
         File.Delete(ArquivoErro)
         Using programa = Iniciar("CYVINIX.exe")
             Ambiente.Esperar(Function() File.Exists(ArquivoErro) AndAlso File.ReadAllText(ArquivoErro).Contains("index"))
-            programa.Kill()
+            ' Responde OK à caixa de erro; sem tela de configurações depois dela, o programa termina.
+            Using tecla = Process.Start("xdotool", "search --sync --name ^Erro$ windowfocus --sync key Return")
+                Assert.True(tecla.WaitForExit(30000))
+            End Using
+            Dim terminou = programa.WaitForExit(30000)
+            If Not terminou Then programa.Kill()
+            Assert.True(terminou)
         End Using
         Assert.Contains("index", File.ReadAllText(ArquivoErro))
     End Sub

@@ -78,6 +78,8 @@ Namespace My
             Catch ex As Exception
                 GravaErro(ex)
                 Mensagem("Houve um erro ao iniciar a aplicação. Verifique se os parâmetros informados estão corretos.", MsgBoxStyle.Critical)
+                ' Cancelled, so no form opens and the program ends.
+                e.Cancel = True
             End Try
         End Sub
 
