@@ -14,6 +14,18 @@ Public Class InicioTestes
         Return Process.Start(New ProcessStartInfo("mono", argumentos) With {.WorkingDirectory = Pasta, .UseShellExecute = False})
     End Function
 
+    ''' <summary>
+    ''' Responde OK à caixa de mensagem do título dado; verdadeiro se o programa termina depois dela.
+    ''' </summary>
+    Private Shared Function RespondeETermina(programa As Process, titulo As String) As Boolean
+        Using tecla = Process.Start("xdotool", String.Format("search --sync --name ^{0}$ windowfocus --sync key Return", titulo))
+            Assert.True(tecla.WaitForExit(30000))
+        End Using
+        Dim terminou = programa.WaitForExit(30000)
+        If Not terminou Then programa.Kill()
+        Return terminou
+    End Function
+
     <Fact>
     Public Sub FenriTraSemArgumentosAvisaEComAcaoDesconhecidaTermina()
         Using programa = Iniciar("FenriTra.exe 1 XYZ")
@@ -30,13 +42,8 @@ Public Class InicioTestes
     Public Sub FenriTraRecebendoComConfiguracaoInvalidaAvisaETermina()
         File.WriteAllLines(Path.Combine(Pasta, "fenritra_config1.ini"), {"127.0.0.1"})
         Using programa = Iniciar("FenriTra.exe 1 REC")
-            ' Responde OK à caixa "Arquivo de configurações inválido.", de título FenriTra.
-            Using tecla = Process.Start("xdotool", "search --sync --name ^FenriTra$ windowfocus --sync key Return")
-                Assert.True(tecla.WaitForExit(30000))
-            End Using
-            Dim terminou = programa.WaitForExit(30000)
-            If Not terminou Then programa.Kill()
-            Assert.True(terminou)
+            ' A caixa "Arquivo de configurações inválido." tem o título FenriTra.
+            Assert.True(RespondeETermina(programa, "FenriTra"))
         End Using
     End Sub
 
@@ -45,13 +52,8 @@ Public Class InicioTestes
         File.Delete(ArquivoErro)
         Using programa = Iniciar("CYVINIX.exe")
             Ambiente.Esperar(Function() File.Exists(ArquivoErro) AndAlso File.ReadAllText(ArquivoErro).Contains("index"))
-            ' Responde OK à caixa de erro; sem tela de configurações depois dela, o programa termina.
-            Using tecla = Process.Start("xdotool", "search --sync --name ^Erro$ windowfocus --sync key Return")
-                Assert.True(tecla.WaitForExit(30000))
-            End Using
-            Dim terminou = programa.WaitForExit(30000)
-            If Not terminou Then programa.Kill()
-            Assert.True(terminou)
+            ' Sem tela de configurações depois da caixa de erro, o programa termina.
+            Assert.True(RespondeETermina(programa, "Erro"))
         End Using
         Assert.Contains("index", File.ReadAllText(ArquivoErro))
     End Sub
