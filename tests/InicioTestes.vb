@@ -15,13 +15,17 @@ Public Class InicioTestes
     End Function
 
     ''' <summary>
-    ''' Responde OK à caixa de mensagem do título dado; verdadeiro se o programa termina depois dela.
+    ''' Responde OK à caixa de mensagem do título dado, de novo enquanto ela estiver aberta (a tecla
+    ''' pode chegar antes de a caixa a aceitar); verdadeiro se o programa termina em 30 segundos.
     ''' </summary>
     Private Shared Function RespondeETermina(programa As Process, titulo As String) As Boolean
-        Using tecla = Process.Start("xdotool", String.Format("search --sync --name ^{0}$ windowfocus --sync key Return", titulo))
-            Assert.True(tecla.WaitForExit(30000))
-        End Using
-        Dim terminou = programa.WaitForExit(30000)
+        Dim limite = Now.AddSeconds(30)
+        While Not programa.WaitForExit(500) AndAlso Now < limite
+            Using tecla = Process.Start("xdotool", String.Format("search --name ^{0}$ windowfocus --sync key Return", titulo))
+                If Not tecla.WaitForExit(5000) Then tecla.Kill()
+            End Using
+        End While
+        Dim terminou = programa.HasExited
         If Not terminou Then programa.Kill()
         Return terminou
     End Function
