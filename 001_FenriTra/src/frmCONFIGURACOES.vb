@@ -8,7 +8,7 @@ Public Class frmCONFIGURACOES
     Private WithEvents _fenriTra As FenriTra
 
 
-    Private Sub frmCYVINIX_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmCONFIGURACOES_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If _alterouTela Then
             If MessageBox.Show("As configurações do equipamento foram alteradas. Deseja salvar?", _
                                "Aviso", _
@@ -20,7 +20,7 @@ Public Class frmCONFIGURACOES
     End Sub
 
 
-    Private Sub frmCYVINIX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCONFIGURACOES_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _configuracoes = New ConfiguracoesCyvinixInmetro().CarregarConfiguracoes(CaminhoAplicacao, CodigoEquipamento)
         AjustarTela()
 

@@ -45,7 +45,7 @@ Public Class frmENVIAR
         _comunicacao.Cancelar = True
     End Sub
 
-    Private Sub lnkEMPRESA_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkENVIAR_EMPRESA.LinkClicked
+    Private Sub lnkENVIAR_EMPRESA_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkENVIAR_EMPRESA.LinkClicked
         EnviarEmpresa()
     End Sub
 

@@ -3,7 +3,7 @@ Public Class frmENVIO
 
     Dim dados_equip As CyvinixREP.stuConfig
 
-    Private Sub btnCANCELAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFECHAR.Click
+    Private Sub btnFECHAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFECHAR.Click
         Me.Close()
     End Sub
 
@@ -91,7 +91,7 @@ Public Class frmENVIO
         While t.IsAlive
 
             ' Maximum is refreshed on every pass because total is only known once the worker
-            ' reports it through cCYVINIX_Progresso. Value is set only while passo <= total,
+            ' reports it through objREP_Progresso. Value is set only while passo <= total,
             ' since a ProgressBar rejects a Value above Maximum.
             ProgressBar1.Maximum = total
 
@@ -140,7 +140,7 @@ Public Class frmENVIO
         End If
     End Sub
 
-    Private Sub cCYVINIX_Progresso(ByVal xTotal As Integer, ByVal xPasso As Integer)
+    Private Sub objREP_Progresso(ByVal xTotal As Integer, ByVal xPasso As Integer)
         total = xTotal
         passo = xPasso
 
@@ -205,7 +205,7 @@ Public Class frmENVIO
 
     Private Sub frmENVIO_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         FenriTra.modPRINCIPAL.CentralizaObjeto(pnlPROGRESSO, Me)
-        AddHandler objREP.Progresso, AddressOf cCYVINIX_Progresso
+        AddHandler objREP.Progresso, AddressOf objREP_Progresso
 
         ' Every transfer connects to dados_equip.IP, so this must run before any link click or
         ' Shown.
