@@ -12,19 +12,19 @@ Public Class Criptografia
 
     Public Shared Function HexadecimalParaByteArray(ByVal hex As String) As Byte()
         Dim comprimento = hex.Length
-        Dim arquivo = New Byte(CInt(comprimento / 2 - 1)) {}
+        Dim bytes = New Byte(CInt(comprimento / 2 - 1)) {}
         For i As Integer = 0 To comprimento - 1 Step 2
-            arquivo(CInt(i / 2)) = Convert.ToByte(hex.Substring(i, 2), 16)
+            bytes(CInt(i / 2)) = Convert.ToByte(hex.Substring(i, 2), 16)
         Next
-        Return arquivo
+        Return bytes
     End Function
 
     Public Shared Function ByteArrayParaHexadecimal(ByVal bytes As Byte(), Optional ByVal removeHyphens As Boolean = True) As String
-        Dim _bytes = BitConverter.ToString(bytes)
+        Dim hexadecimal = BitConverter.ToString(bytes)
         If removeHyphens Then
-            _bytes = _bytes.Replace("-", "")
+            hexadecimal = hexadecimal.Replace("-", "")
         End If
-        Return _bytes.ToUpper()
+        Return hexadecimal.ToUpper()
     End Function
 
     Public Shared Function ToByteArray(ByVal byteString As String) As Byte()
@@ -33,15 +33,15 @@ Public Class Criptografia
 
     Public Shared Function CriarHashAES() As Byte()
         Dim random As RandomNumberGenerator = RandomNumberGenerator.Create()
-        Dim arq = New Byte(31) {}
-        random.GetBytes(arq)
+        Dim chave = New Byte(31) {}
+        random.GetBytes(chave)
 
-        Return arq
+        Return chave
     End Function
 
-    Public Shared Function CriarAutenticacao(ByVal defaultMasterKey As String, ByVal fazerDepois As String, ByVal senha As String) As String
+    Public Shared Function CriarAutenticacao(ByVal defaultMasterKey As String, ByVal cabecalho As String, ByVal senha As String) As String
         Dim defaultMasterKeyByteArray = HexadecimalParaByteArray(defaultMasterKey)
-        Dim shahash1 = SHA256.Create().ComputeHash(Encoding.GetBytes(fazerDepois))
+        Dim shahash1 = SHA256.Create().ComputeHash(Encoding.GetBytes(cabecalho))
         Dim shahash2 = SHA256.Create().ComputeHash(Encoding.GetBytes(senha))
         Dim chave = New Byte(shahash1.Length - 1) {}
 
@@ -85,17 +85,14 @@ Public Class Criptografia
     End Function
 
     Public Shared Function EncriptarAESCBC(ByVal dados As String, ByVal hash As Byte()) As String
-        Dim _aesManaged = New AesManaged()
-        _aesManaged.Mode = CipherMode.CBC
-        _aesManaged.Padding = PaddingMode.Zeros
-        Using _aes = _aesManaged
+        Using _aes As New AesManaged() With {.Mode = CipherMode.CBC, .Padding = PaddingMode.Zeros}
             Dim IV = New Byte(15) {}
             Dim _encryptor = _aes.CreateEncryptor(hash, IV)
 
             Using _ms = New MemoryStream()
                 Using _cs = New CryptoStream(_ms, _encryptor, CryptoStreamMode.Write)
-                    Dim arq = Encoding.GetBytes(dados)
-                    _cs.Write(arq, 0, arq.Length)
+                    Dim bytes = Encoding.GetBytes(dados)
+                    _cs.Write(bytes, 0, bytes.Length)
                     _cs.FlushFinalBlock()
                 End Using
                 Return Criptografia.ByteArrayParaHexadecimal(_ms.ToArray(), True)
@@ -104,24 +101,21 @@ Public Class Criptografia
     End Function
 
     Public Shared Function DesencriptarAESCBC(ByVal dados As Byte(), ByVal hash As Byte()) As String
-        Dim _aesManaged = New AesManaged()
-        _aesManaged.Mode = CipherMode.CBC
-        _aesManaged.Padding = PaddingMode.Zeros
-        Using _aes = _aesManaged
+        Using _aes As New AesManaged() With {.Mode = CipherMode.CBC, .Padding = PaddingMode.Zeros}
             Dim IV = New Byte(15) {}
             Dim _decryptor = _aes.CreateDecryptor(hash, IV)
 
             Using _ms = New MemoryStream(dados)
                 Using _cs = New CryptoStream(_ms, _decryptor, CryptoStreamMode.Read)
-                    Dim arq = New Byte(CInt(_ms.Length - 1)) {}
+                    Dim bytes = New Byte(CInt(_ms.Length - 1)) {}
                     Dim lidos As Integer = 0, n As Integer
                     Do
-                        n = _cs.Read(arq, lidos, arq.Length - lidos)
+                        n = _cs.Read(bytes, lidos, bytes.Length - lidos)
                         lidos += n
-                    Loop While n > 0 AndAlso lidos < arq.Length
+                    Loop While n > 0 AndAlso lidos < bytes.Length
 
                     ' The zero padding is not removed by the cipher, so it is trimmed from the text.
-                    Return Encoding.GetString(arq, 0, lidos).TrimEnd(ChrW(0))
+                    Return Encoding.GetString(bytes, 0, lidos).TrimEnd(ChrW(0))
                 End Using
             End Using
         End Using
