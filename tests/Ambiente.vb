@@ -40,12 +40,12 @@ Public Class Ambiente
     End Function
 
     Public Sub GravarFuncionarios(ParamArray linhas As String())
-        File.WriteAllLines(Pasta & "fun_sai.txt", linhas, encodingASCII)
+        File.WriteAllLines(Pasta & "fun_sai.txt", linhas, encodingWindows1252)
     End Sub
 
     Public Sub GravarEmpresa(nome As String)
         File.WriteAllText(Pasta & "emp_sai.txt", "1" & "12.345.678/0001-90".PadRight(18) & Space(52) &
-                          "RUA DAS FLORES, 100".PadRight(100) & Space(100) & "123456789012" & Space(3) & nome.PadRight(150), encodingASCII)
+                          "RUA DAS FLORES, 100".PadRight(100) & Space(100) & "123456789012" & Space(3) & nome.PadRight(150), encodingWindows1252)
     End Sub
 
     ''' <summary>

@@ -109,7 +109,7 @@ Public Class OperacoesTestes
             Call New FileHelper().SalvarFuncionariosRejeitados(arquivo, New List(Of EnvioRejeitado) From {
                 New EnvioRejeitado With {.Funcionario = funcionario, .Motivo = "Nº Identificador cadastrado para outro PIS"}})
 
-            Dim linha = File.ReadAllLines(arquivo, encodingASCII).Single()
+            Dim linha = File.ReadAllLines(arquivo, encodingWindows1252).Single()
             Assert.Equal("12".PadRight(20) & " " & "JOAO".PadRight(100) & " " & "012345678901".PadRight(20) & " Nº Identificador cadastrado para outro PIS", linha)
         End Using
     End Sub

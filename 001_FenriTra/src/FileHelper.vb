@@ -6,7 +6,7 @@ Public Class FileHelper
         Dim _funcionariosAD As New List(Of Funcionario)
         If File.Exists(modPRINCIPAL.CaminhoAplicacao & "fun_sai.txt") Then
             Dim _linha As String
-            Using _sr As New StreamReader(modPRINCIPAL.CaminhoAplicacao & "fun_sai.txt", modPRINCIPAL.encodingASCII)
+            Using _sr As New StreamReader(modPRINCIPAL.CaminhoAplicacao & "fun_sai.txt", modPRINCIPAL.encodingWindows1252)
                 While Not _sr.EndOfStream
                     _linha = _sr.ReadLine
                     If Not String.IsNullOrEmpty(_linha) Then
@@ -41,7 +41,7 @@ Public Class FileHelper
 
             Dim _linha As String
 
-            Using _sr As New StreamReader(modPRINCIPAL.CaminhoAplicacao & "emp_sai.txt", encoding:=modPRINCIPAL.encodingASCII)
+            Using _sr As New StreamReader(modPRINCIPAL.CaminhoAplicacao & "emp_sai.txt", encoding:=modPRINCIPAL.encodingWindows1252)
                 _linha = _sr.ReadLine
             End Using
 
@@ -58,7 +58,7 @@ Public Class FileHelper
     End Function
 
     Public Sub SalvarEnvioOK(listaPis As IEnumerable(Of String))
-        Using _sw = New StreamWriter(modPRINCIPAL.CaminhoAplicacao & "envio_ok.txt", False, encoding:=modPRINCIPAL.encodingASCII)
+        Using _sw = New StreamWriter(modPRINCIPAL.CaminhoAplicacao & "envio_ok.txt", False, encoding:=modPRINCIPAL.encodingWindows1252)
 
             For Each _pis In listaPis
                 _sw.WriteLine(_pis)
@@ -71,7 +71,7 @@ Public Class FileHelper
 
         Try
 
-            Using sWriter As New StreamWriter(nomeArquivo, False, modPRINCIPAL.encodingASCII)
+            Using sWriter As New StreamWriter(nomeArquivo, False, modPRINCIPAL.encodingWindows1252)
 
                 rejeitados.ForEach(Sub(r) sWriter.WriteLine(String.Format("{0} {1} {2} {3}", _
                                                                           r.Funcionario.NumeroIdentificador.ToString.PadRight(20), _

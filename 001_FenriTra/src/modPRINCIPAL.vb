@@ -11,7 +11,7 @@ Public Module modPRINCIPAL
     ''' <summary>
     ''' Windows-1252, a codificação dos arquivos de troca (fun_sai.txt, emp_sai.txt).
     ''' </summary>
-    Public encodingASCII As Encoding = Encoding.GetEncoding(1252)
+    Public encodingWindows1252 As Encoding = Encoding.GetEncoding(1252)
 
     Public AgendDataHora As Boolean
     Public AgendLista As Boolean
