@@ -70,7 +70,7 @@ Public Class ConfiguracoesCyvinixInmetro
 
         ' caminho must already end with a separator. For example, caminho "C:\app\" and code "3"
         ' give "C:\app\fenritra_config3.ini", and SalvarConfiguracoes must build the same name.
-        Dim nomeCarregado As String = String.Format("{0}{1}{2}.ini", caminho, NOME_ARQUIVO, codigoEquipamento.ToString())
+        Dim nomeCarregado As String = String.Format("{0}{1}{2}.ini", caminho, NOME_ARQUIVO, codigoEquipamento)
 
         If System.IO.File.Exists(nomeCarregado) Then
 
@@ -95,7 +95,7 @@ Public Class ConfiguracoesCyvinixInmetro
 
         Try
 
-            Using writer As New System.IO.StreamWriter(caminho & NOME_ARQUIVO & codigoEquipamento.ToString() & ".ini")
+            Using writer As New System.IO.StreamWriter(caminho & NOME_ARQUIVO & codigoEquipamento & ".ini")
                 writer.WriteLine(IP)
                 writer.WriteLine(TiraZerosEsquerda(NSR))
                 writer.WriteLine(CPF)

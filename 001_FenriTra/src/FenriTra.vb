@@ -391,7 +391,7 @@ Public Class FenriTra
             Catch ex As RepProtocolException When ex.ErrorCode = CodigoErro.REMOTE_PROTOCOL_INVALID_URI
             End Try
 
-            Select Case CType(operacao, TipoOperacao)
+            Select Case operacao
                 Case TipoOperacao.ENVIAR_DATA_HORA
                     EnviarDataHora(Now)
 
@@ -418,7 +418,7 @@ Public Class FenriTra
         Catch ex As RepProtocolException
             ' Protocol errors are shown by the description of their error code, not the
             ' exception message. Only the generic branch calls GravaErro.
-            Return ResultadoOperacao.ComErro(RetornaDescricaoValorEnum(CType(ex.ErrorCode, [Enum])))
+            Return ResultadoOperacao.ComErro(RetornaDescricaoValorEnum(ex.ErrorCode))
         Catch ex As Exception
             GravaErro(ex)
             Return ResultadoOperacao.ComErro(ex.Message)

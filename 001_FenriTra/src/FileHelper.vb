@@ -13,7 +13,7 @@ Public Class FileHelper
                         Dim _funcionarioAD As New Funcionario
                         _funcionarioAD.NumeroIdentificador = modPRINCIPAL.TiraZerosEsquerda(_linha.Substring(0, 20))
                         _funcionarioAD.Nome = modPRINCIPAL.Tira_Acentos(_linha.Substring(24, 50).Trim())
-                        _funcionarioAD.Acao = CStr(CChar(_linha.Substring(95, 1)))
+                        _funcionarioAD.Acao = _linha.Substring(95, 1)
                         _funcionarioAD.Pis = _linha.Substring(74, 20).Trim
 
                         _funcionariosAD.Add(_funcionarioAD)
@@ -74,9 +74,9 @@ Public Class FileHelper
             Using sWriter As New StreamWriter(nomeArquivo, False, modPRINCIPAL.encodingWindows1252)
 
                 rejeitados.ForEach(Sub(r) sWriter.WriteLine(String.Format("{0} {1} {2} {3}", _
-                                                                          r.Funcionario.NumeroIdentificador.ToString.PadRight(20), _
-                                                                          r.Funcionario.Nome.ToString.PadRight(100), _
-                                                                          r.Funcionario.Pis.ToString.PadRight(20), _
+                                                                          r.Funcionario.NumeroIdentificador.PadRight(20), _
+                                                                          r.Funcionario.Nome.PadRight(100), _
+                                                                          r.Funcionario.Pis.PadRight(20), _
                                                                           r.Motivo)))
             End Using
 

@@ -15,7 +15,7 @@ Public Class ProtocoloCyvinix
         Dim autenticacao = Criptografia.CriarAutenticacao(configuracoes.MasterKey, res.Cabecalho, configuracoes.Senha)
         ' Parametros already ends with "&", so AUT follows directly: AUT=<CPF
         ' digits>;<authentication>.
-        res.Parametros &= Convert.ToString("AUT=" & Somente_Numeros(configuracoes.CPF) & ";") & autenticacao
+        res.Parametros &= "AUT=" & Somente_Numeros(configuracoes.CPF) & ";" & autenticacao
 
         Return res
 

@@ -50,7 +50,7 @@ Public Class frmENVIO
         Dim msg_erro As String = ""
 
         If objREP.Conectar(dados_equip.IP) Then
-            Dim cod_erro As Integer = CInt(objREP.EnviaEmpresa())
+            Dim cod_erro As Integer = objREP.EnviaEmpresa()
 
             ' A nonzero code converts to True and means failure; zero means success.
             If cod_erro Then
