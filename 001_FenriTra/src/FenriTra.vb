@@ -42,15 +42,15 @@ Public Class FenriTra
     ''' The device date is parsed with pt-BR rules, so day comes before month.
     ''' </summary>
     Private Function ObterDataHora() As Date
-        Dim response = _server.Get(OBTER_DATA_HORA, 10000)
+        Dim response = _server.Get(OBTER_DATA_HORA, HttpHelper.TIMEOUT_PADRAO)
         Return Date.Parse(response, System.Globalization.CultureInfo.GetCultureInfo("pt-BR"))
     End Function
     Private Function ObterStatusImpressora() As Integer
-        Dim response = _server.Get(OBTER_STATUS_IMPRESSORA, 10000)
+        Dim response = _server.Get(OBTER_STATUS_IMPRESSORA, HttpHelper.TIMEOUT_PADRAO)
         Return Integer.Parse(response)
     End Function
     Private Function ObterStatusBateria() As Dictionary(Of String, String)
-        Dim response = _server.Get(OBTER_STATUS_BATERIA, 10000)
+        Dim response = _server.Get(OBTER_STATUS_BATERIA, HttpHelper.TIMEOUT_PADRAO)
         Return _protocolo.Parse(response)
     End Function
 
@@ -60,15 +60,15 @@ Public Class FenriTra
     ''' the edit and include routes.
     ''' </summary>
     Private Function ObterEmpregador() As Boolean
-        Dim resposta = _server.Get(OBTER_EMPREGADOR, 10000)
+        Dim resposta = _server.Get(OBTER_EMPREGADOR, HttpHelper.TIMEOUT_PADRAO)
         Return Not resposta.Contains("ERROR") OrElse resposta.Contains("CNPJ")
     End Function
     Private Function ObterStatusMrp() As Dictionary(Of String, String)
-        Dim response = _server.Get(OBTER_STATUS_MRP, 10000)
+        Dim response = _server.Get(OBTER_STATUS_MRP, HttpHelper.TIMEOUT_PADRAO)
         Return _protocolo.Parse(response)
     End Function
     Private Function ObterStatusMt() As Dictionary(Of String, String)
-        Dim response = _server.Get(OBTER_STATUS_MT, 10000)
+        Dim response = _server.Get(OBTER_STATUS_MT, HttpHelper.TIMEOUT_PADRAO)
         Return _protocolo.Parse(response)
     End Function
     Private Function ObterUltimoNsr() As String
@@ -76,7 +76,7 @@ Public Class FenriTra
         Return TiraZerosEsquerda(status.FirstOrDefault(Function(n) n.Key.Equals("Last NSR")).Value)
     End Function
     Private Function ObterFuncionario(pis As String) As Boolean
-        Dim resposta = _server.Get(OBTER_FUNCIONARIO_POR_PIS & pis, 10000)
+        Dim resposta = _server.Get(OBTER_FUNCIONARIO_POR_PIS & pis, HttpHelper.TIMEOUT_PADRAO)
         Return Not resposta.Contains("ERROR") OrElse resposta.Contains("PIS")
     End Function
     Private Sub IncluirFuncionarios(funcionarios As List(Of Funcionario))
@@ -107,12 +107,12 @@ Public Class FenriTra
         Dim funcionarios As New List(Of Funcionario)
         ' The header gives the number of enrolled employees. Blocks are then fetched until
         ' that many lines have been parsed.
-        Dim result = Regex.Match(_server.Get(INFORMAR_RECEBIMENTO_FUNCIONARIOS, 10000), "ENROLLED EMPLOYEES:(\d+);")
+        Dim result = Regex.Match(_server.Get(INFORMAR_RECEBIMENTO_FUNCIONARIOS, HttpHelper.TIMEOUT_PADRAO), "ENROLLED EMPLOYEES:(\d+);")
         Dim total As String = result.Groups(1).Value, contador As Integer = 0
 
         If result.Success Then
             While contador < total
-                Dim response = _server.Get(OBTER_BLOCO_FUNCIONARIOS, 10000).Split({ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+                Dim response = _server.Get(OBTER_BLOCO_FUNCIONARIOS, HttpHelper.TIMEOUT_PADRAO).Split({ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
                 For i = 0 To response.Length - 1
                     result = Regex.Match(response(i), "(.+),(\d+),(\d+)?,([0-9a-fA-F),([0-9a-fA-F]+);")
                     ' Lines that do not match are skipped and do not count toward the total.
@@ -234,7 +234,7 @@ Public Class FenriTra
         ' Only the last two digits of the year are sent.
         obj.Add("ANO", dataHora.ToString("yy"))
 
-        _server.Post(ENVIAR_DATA_HORA, _protocolo.SerializarDados(obj, _configuracoes), 10000, Nothing)
+        _server.Post(ENVIAR_DATA_HORA, _protocolo.SerializarDados(obj, _configuracoes), HttpHelper.TIMEOUT_PADRAO, Nothing)
     End Sub
     Private Sub EnviarEmpregador()
         Dim obj As Dictionary(Of String, String) = _arquivos.LerArquivoEmpresa()
@@ -335,14 +335,14 @@ Public Class FenriTra
         Dim chave As String = ByteArrayParaHexadecimal(hash, True)
         ' Dashes are stripped from the password before it goes into the RSA payload.
         Dim dadosCriptografar = String.Format("Key={0}&Slot=1&Pass={1}", chave, pass.Replace("-", ""))
-        Dim keyRSA = _server.Get("/Key/GetKeyRSA", 10000)
+        Dim keyRSA = _server.Get("/Key/GetKeyRSA", HttpHelper.TIMEOUT_PADRAO)
         Dim resultadoParse = _protocolo.Parse(keyRSA)
 
         Dim parametros As New DadosSerializados With {
             .Parametros = "RSA=" & EncriptarRSA2048(dadosCriptografar, resultadoParse("Module"), "101")
         }
 
-        _server.Post("/Key/SetKeyAES", parametros, 10000, Nothing)
+        _server.Post("/Key/SetKeyAES", parametros, HttpHelper.TIMEOUT_PADRAO, Nothing)
     End Sub
     ''' <summary>
     ''' The AES key must reach the device through RSA before the legacy command encrypted with
@@ -366,7 +366,7 @@ Public Class FenriTra
             .Parametros = String.Format("Slot=1&Crypto={0}", encriptado)
         }
 
-        _server.Post("/Exec", parametros, 10000, hashAES)
+        _server.Post("/Exec", parametros, HttpHelper.TIMEOUT_PADRAO, hashAES)
     End Sub
     Public Sub New()
         _configuracoes = New ConfiguracoesCyvinixInmetro().CarregarConfiguracoes(CaminhoAplicacao, CodigoEquipamento)
@@ -385,7 +385,7 @@ Public Class FenriTra
                 ' A device that answers COMMAND_DEPRECATED is switched to legacy mode first.
                 ' REMOTE_PROTOCOL_INVALID_URI is ignored and the operation continues. Any
                 ' other protocol error goes to the outer handler.
-                _server.Get("/Key/GetLegacy", 10000)
+                _server.Get("/Key/GetLegacy", HttpHelper.TIMEOUT_PADRAO)
             Catch ex As RepProtocolException When ex.ErrorCode = CodigoErro.COMMAND_DEPRECATED
                 SetarModoLegado()
             Catch ex As RepProtocolException When ex.ErrorCode = CodigoErro.REMOTE_PROTOCOL_INVALID_URI
