@@ -5,7 +5,7 @@ Imports Xunit
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' O arquivo de configurações e as regras com que a tela de configurações o aceita (F2).
+''' O arquivo de configurações e as regras com que a tela de configurações o aceita.
 ''' </summary>
 Public Class ConfiguracaoTestes
 

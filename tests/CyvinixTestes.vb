@@ -4,7 +4,7 @@ Imports CYVINIX
 Imports Xunit
 
 ''' <summary>
-''' Cada tarefa do CYVINIX (C2 a C8), pelo CyvinixREP e pelas telas, contra o relógio substituto.
+''' Cada tarefa do CYVINIX, pelo CyvinixREP e pelas telas, contra o relógio substituto.
 ''' </summary>
 Public Class CyvinixTestes
 

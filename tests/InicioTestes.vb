@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' O início dos dois programas com argumentos errados (F1, C1) e do REC com configuração inválida (F12),
+''' O início dos dois programas com argumentos errados e do REC com configuração inválida,
 ''' como o sistema de ponto os chama.
 ''' </summary>
 Public Class InicioTestes

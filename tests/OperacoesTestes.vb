@@ -3,7 +3,7 @@ Imports FenriTra
 Imports Xunit
 
 ''' <summary>
-''' Cada operação do FenriTra (F4 a F12), por ExecutarOperacao como as telas a chamam, contra o
+''' Cada operação do FenriTra, por ExecutarOperacao como as telas a chamam, contra o
 ''' relógio substituto, cada teste no seu endereço 127.0.0.x.
 ''' </summary>
 Public Class OperacoesTestes

@@ -4,7 +4,7 @@ Imports FenriTra
 Imports Xunit
 
 ''' <summary>
-''' As telas como o programa as abre: CONFIG (F2, F3) e ENV agendado (F9).
+''' As telas como o programa as abre: CONFIG e ENV agendado.
 ''' </summary>
 Public Class TelasTestes
 
