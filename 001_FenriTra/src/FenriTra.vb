@@ -224,23 +224,23 @@ Public Class FenriTra
         RaiseEvent RecebeStatus(dados)
     End Sub
     Private Sub EnviarDataHora(dataHora As Date)
-        Dim dados As New Dictionary(Of String, String)
+        Dim obj As New Dictionary(Of String, String)
         ' The hour is sent on the 24-hour clock.
-        dados.Add("HORA", dataHora.ToString("HH"))
-        dados.Add("MIN", dataHora.ToString("mm"))
-        dados.Add("SEG", dataHora.ToString("ss"))
-        dados.Add("DIA", dataHora.ToString("dd"))
-        dados.Add("MES", dataHora.ToString("MM"))
+        obj.Add("HORA", dataHora.ToString("HH"))
+        obj.Add("MIN", dataHora.ToString("mm"))
+        obj.Add("SEG", dataHora.ToString("ss"))
+        obj.Add("DIA", dataHora.ToString("dd"))
+        obj.Add("MES", dataHora.ToString("MM"))
         ' Only the last two digits of the year are sent.
-        dados.Add("ANO", dataHora.ToString("yy"))
+        obj.Add("ANO", dataHora.ToString("yy"))
 
-        _server.Post(ENVIAR_DATA_HORA, _protocolo.SerializarDados(dados, _configuracoes), HttpHelper.TIMEOUT_PADRAO, Nothing)
+        _server.Post(ENVIAR_DATA_HORA, _protocolo.SerializarDados(obj, _configuracoes), HttpHelper.TIMEOUT_PADRAO, Nothing)
     End Sub
     Private Sub EnviarEmpregador()
-        Dim dados As Dictionary(Of String, String) = _arquivos.LerArquivoEmpresa()
+        Dim obj As Dictionary(Of String, String) = _arquivos.LerArquivoEmpresa()
         Dim rota As String = If(ObterEmpregador(), ALTERAR_EMPREGADOR, INCLUIR_EMPREGADOR)
 
-        _server.Post(rota, _protocolo.SerializarDados(dados, _configuracoes), 15000, Nothing)
+        _server.Post(rota, _protocolo.SerializarDados(obj, _configuracoes), 15000, Nothing)
     End Sub
     Private Sub EnviarFuncionarios()
         Dim arquivos = _arquivos.LerArquivoFuncionarios
