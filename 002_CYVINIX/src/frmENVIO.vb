@@ -91,12 +91,13 @@ Public Class frmENVIO
         While t.IsAlive
 
             ' Maximum is refreshed on every pass because total is only known once the worker
-            ' reports it through objREP_Progresso. Value is set only while passo <= total,
-            ' since a ProgressBar rejects a Value above Maximum.
-            ProgressBar1.Maximum = total
+            ' reports it through objREP_Progresso. Each is read once per pass, so Value, set only
+            ' while passo <= total, never exceeds the Maximum just set (a ProgressBar rejects that).
+            Dim total_lido As Integer = total, passo_lido As Integer = passo
+            ProgressBar1.Maximum = total_lido
 
-            If passo <= total Then
-                ProgressBar1.Value = passo
+            If passo_lido <= total_lido Then
+                ProgressBar1.Value = passo_lido
             End If
 
             System.Threading.Thread.Sleep(50)
